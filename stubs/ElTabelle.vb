@@ -105,7 +105,7 @@ Namespace GrapeCity.Win.ElTabelle
     End Class
 
     Public Class HeaderRange
-        Private mlstCells As New List(Of HeaderCell)
+        Private mlstCells As List(Of HeaderCell)
         Friend Sub New(ByVal lstCells As List(Of HeaderCell))
             mlstCells = lstCells
         End Sub
