@@ -69,6 +69,9 @@ Public Class Frm移動先設定
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         Dim i As Integer
 
+        ' 編集中の個数は確定せずに捨てる
+        dgv移動先店舗.CancelEdit()
+
         'INSERTする際にデフォルト値が設定されていないため
         For i = 0 To dgv移動先店舗.RowCount - 1
             dgv移動先店舗.Rows(i).Cells(2).Value = 0
@@ -97,6 +100,9 @@ Public Class Frm移動先設定
         Dim key(0) As Object
         Dim objrow As DataRow
         Dim intTotal As Integer = 0
+
+        ' 編集中の個数を在庫数と照らして確定する。在庫数オーバーのときは実行しない
+        If Not (Me.Validate() AndAlso dgv移動先店舗.EndEdit()) Then Exit Sub
 
         For i = 0 To dgv移動先店舗.Rows.Count - 1
             ' The code column holds text, so it is converted back to Integer to match the type of

@@ -12,13 +12,17 @@ Public Class T03_移動Test
                     Cls操作.個数入力(d.dgv移動先店舗, 0, "3")
                     Cls操作.個数入力(d.dgv移動先店舗, 1, "1")
                     Assert.Equal("4", d.txt移動先合計.Text)
+                    '/ 南口店へ 1 を打ったまま（編集中のまま）F12 を押す
+                    d.dgv移動先店舗.BeginEdit(True)
+                    d.dgv移動先店舗.EditingControl.Text = "1"
                     Cls操作.キー(d, Keys.F12)
                 End Sub) _
             .画面(Of Frm店間移動設定)(
                 Sub(f)
-                    Assert.Equal({4D, 1D}, {Cls操作.値(f.mrs明細, 1, "O_01"), Cls操作.値(f.mrs明細, 1, "E_01")})
+                    Assert.Equal({5D, 0D}, {Cls操作.値(f.mrs明細, 1, "O_01"), Cls操作.値(f.mrs明細, 1, "E_01")})
                     Assert.Equal({3D, 5D}, {Cls操作.値(f.mrs明細, 2, "I_01"), Cls操作.値(f.mrs明細, 2, "E_01")})
                     Assert.Equal({1D, 2D}, {Cls操作.値(f.mrs明細, 3, "I_01"), Cls操作.値(f.mrs明細, 3, "E_01")})
+                    Assert.Equal(1D, Cls操作.値(f.mrs明細, 4, "I_01"))
                 End Sub)
         objUser.実行()
     End Sub
@@ -34,19 +38,23 @@ Public Class T03_移動Test
                     Cls操作.個数入力(dgv, 0, "3")
                     Cls操作.個数入力(dgv, 1, "9")
                     Assert.Equal({"3", "1"}, {d.txt移動先合計.Text, CStr(dgv.CurrentCell.RowIndex)})
+                    '/ 在庫数オーバーのまま F12 を押しても実行しない
+                    Cls操作.キー(d, Keys.F12)
+                    Assert.True(d.Visible And dgv.IsCurrentCellInEditMode)
                     dgv.EditingControl.Text = "2"
                     dgv.CurrentCell = dgv(2, 2)
                     Assert.Equal("5", d.txt移動先合計.Text)
 
                     dgv.BeginEdit(True)
                     Assert.Equal({True, False}, {Cls操作.打鍵(dgv.EditingControl, "a"c), Cls操作.打鍵(dgv.EditingControl, "7"c)})
-                    dgv.EndEdit()
-
+                    '/ 打ったままの個数も F3 で 0 に戻る
+                    dgv.EditingControl.Text = "1"
                     Cls操作.キー(d, Keys.F3)
                     Assert.Equal({"0", "0", "0", "0", "0"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)).Concat({d.txt移動先合計.Text}))
                     Cls操作.個数入力(dgv, 0, "1")
                     Cls操作.キー(d, Keys.F1)
                 End Sub) _
+            .応答("在庫数オーバー", DialogResult.OK) _
             .応答("在庫数オーバー", DialogResult.OK) _
             .画面(Of Frm店間移動設定)(
                 Sub(f)
