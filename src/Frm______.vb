@@ -237,7 +237,6 @@ Public Class Frm店間移動設定
                         Sub明細表示_main()
                     End If
                 End If
-                mdtb分配.Clear()
             Case F配分印字
                 ' The last argument makes this wait until SK5009 exits, so the screen is blocked
                 ' meanwhile.
@@ -249,8 +248,8 @@ Public Class Frm店間移動設定
     End Sub
     ''' <summary>
     ''' Calls fnc分配_新規 once per pending row, one line each time. It stops at the first False and
-    ''' returns False. sub分配_Clear_All runs every time so no values carry over from the previous
-    ''' row.
+    ''' returns False, leaving pending only the rows not yet registered. sub分配_Clear_All runs every
+    ''' time so no values carry over from the previous row.
     ''' </summary>
     Private Function Fnc分配データ_Insert() As Boolean
 
@@ -287,6 +286,10 @@ Public Class Frm店間移動設定
 
                 If .fnc分配_新規() = False Then
                     Fnc分配データ_Insert = False
+                    '登録済みの行を除く
+                    For J As Integer = 1 To I
+                        mdtb分配.Rows.RemoveAt(0)
+                    Next
                     Exit For
                 End If
 
@@ -377,6 +380,7 @@ Public Class Frm店間移動設定
                 Call subMrs明細_Date_set()
                 mrs明細.Visible = True
             End If
+            .Dispose()
         End With
     End Sub
     ''' <summary>

@@ -47,7 +47,9 @@ Public Class T04_登録Test
                     Cls操作.キー(f, Keys.F12)
                     Dim intSEQ As Integer = CInt(gFncDB_Read().Tables("SEQ").Rows(0)("NO"))
                     Assert.Equal(43, intSEQ)
-                    Assert.Equal({"1 4 1 43 0 1 A001 1 1 4901234000111 2 3 1 SK5104A", "1 4 1 43 0 2 A001 1 1 4901234000111 3 1 1 SK5104A"},
+                    '/ No と答えた 1 回目の移動（伝票 42）も残っていて、ともに登録される
+                    Assert.Equal({"1 4 1 42 0 1 A001 1 1 4901234000111 2 3 1 SK5104A", "1 4 1 42 0 2 A001 1 1 4901234000111 3 1 1 SK5104A",
+                                  "1 4 1 43 0 1 A001 1 1 4901234000111 2 3 1 SK5104A", "1 4 1 43 0 2 A001 1 1 4901234000111 3 1 1 SK5104A"},
                                  FncBUNPAI().Select(Function(r) String.Join(" ", r.ItemArray.Where(Function(v, i) i <> 3 And i <> 13))))
                     Assert.Equal(CInt(Format(Today, "yyyyMMdd")), CInt(FncBUNPAI()(0)("SDATE")))
                 End Sub) _
@@ -55,17 +57,23 @@ Public Class T04_登録Test
         objUser.実行()
     End Sub
 
+    '/ 同じ伝票・行があるため、2 行目（北口店へ 1）だけが登録できない
     <Fact>
     Public Sub 登録できなければ明細はそのまま()
         Dim objUser As New Cls操作
-        objUser.DB変更(Sub(ds) ds.Tables("BUNPAI").Rows.Add(1, 4, 1, CInt(Format(Today, "yyyyMMdd")), 42, 0, 1, "A001", 1, 1, 0, 2, 3, 0, 1, "SK5104A"))
+        objUser.DB変更(Sub(ds) ds.Tables("BUNPAI").Rows.Add(1, 4, 1, CInt(Format(Today, "yyyyMMdd")), 42, 0, 2, "A001", 1, 1, 0, 3, 1, 0, 1, "SK5104A"))
         Fnc移動(objUser.商品選択(0)) _
             .画面(Of Frm店間移動設定)(
                 Sub(f)
                     Cls操作.キー(f, Keys.F12)
-                    Assert.Single(FncBUNPAI())
+                    Assert.Equal({"2 0", "1 4901234000111"}, FncBUNPAI().Select(Function(r) r("GYO") & " " & r("JAN")))
                     Assert.Equal({4D, 1D}, {Cls操作.値(f.mrs明細, 1, "O_01"), Cls操作.値(f.mrs明細, 1, "E_01")})
+                    '/ 妨げの行を消して F12 をやり直すと、残りの行が登録される
+                    objUser.DB変更(Sub(ds) ds.Tables("BUNPAI").Rows(0).Delete())
+                    Cls操作.キー(f, Keys.F12)
+                    Assert.Equal({"1 4901234000111", "2 4901234000111"}, FncBUNPAI().Select(Function(r) r("GYO") & " " & r("JAN")))
                 End Sub) _
+            .応答("分配データを登録します。", DialogResult.Yes) _
             .応答("分配データを登録します。", DialogResult.Yes)
         objUser.実行()
     End Sub
