@@ -127,14 +127,14 @@ Public Class Frm店間移動設定
         CntFP.cntsubFP_Disp(1)
 
         txt基準日.Text = gFrmプリント範囲.txt日付From.Text
-        ' SuB合計表示 sets mintMaker and mstrHINBAN, which Sub明細_main reads, so it must run first.
+        ' Sub合計表示 sets mintMaker and mstrHINBAN, which Sub明細_main reads, so it must run first.
         ' When blnCutFlag is set, those public fields must already hold values.
         If Not (blnCutFlag) Then
             '合計データ設定
             SubMrs合計_Set()
 
             'グリッド部　合計データ表示
-            SuB合計表示()
+            Sub合計表示()
         End If
 
         ' This may close the form when no rows are found.
@@ -184,7 +184,7 @@ Public Class Frm店間移動設定
         mrs合計.ColumnHeaders(17, 0).Value = "消化率"
 
     End Sub
-    Private Sub SuB合計表示()
+    Private Sub Sub合計表示()
 
 
         Dim dRow As DataRow
@@ -552,12 +552,12 @@ Public Class Frm店間移動設定
         Fnc明細取得_Main = True
         ' If the maker and 品番 are the same as the last fetch, gdtb店移動 is kept and success is
         ' returned. The _B values are updated whether or not the fetch succeeds.
-        If (mintMaker = mintmaker_B) And (mstrHINBAN = mstrhinban_B) Then
+        If (mintMaker = mintMaker_B) And (mstrHINBAN = mstrHINBAN_B) Then
         Else
             Fnc明細取得_Main = Fnc明細取得_Sub()
         End If
-        mintmaker_B = mintMaker
-        mstrhinban_B = mstrHINBAN
+        mintMaker_B = mintMaker
+        mstrHINBAN_B = mstrHINBAN
 
     End Function
 

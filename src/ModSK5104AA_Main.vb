@@ -28,8 +28,8 @@ Module ModSK5104AA_Main
     Public gItemData As udtItemData
 
     '前回取得したメーカー・品番
-    Public mintmaker_B As Integer
-    Public mstrhinban_B As String
+    Public mintMaker_B As Integer
+    Public mstrHINBAN_B As String
 
     '抽出条件
     Public gintRbn2_Type As Integer

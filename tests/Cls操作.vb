@@ -26,8 +26,8 @@ Public Class Cls操作
         Directory.CreateDirectory(mstrDir)
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SK5104A_DB.xml"), Path.Combine(mstrDir, "SK5104A_DB.xml"))
         Environment.SetEnvironmentVariable(DB_ENV, Path.Combine(mstrDir, "SK5104A_DB.xml"))
-        mintmaker_B = 0
-        mstrhinban_B = Nothing
+        mintMaker_B = 0
+        mstrHINBAN_B = Nothing
     End Sub
 
     '/ 複製したデータベースを書き換える
