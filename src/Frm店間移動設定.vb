@@ -39,15 +39,15 @@ Public Class Frm店間移動設定
 
 #Region "フォームコントロール・イベント"
     ''' <summary>
-    ''' Key codes 112 to 135 (F1 to F24) become function numbers 1 to 24, matching the F constants.
+    ''' F1 to F24 become function numbers 1 to 24, matching the F constants.
     ''' Holding Shift switches the panel to display 2, and KeyUp restores 1. The form sees the keys
     ''' first because KeyPreview is on.
     ''' </summary>
     Private Sub Frm店間移動_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.ShiftKey Then
             CntFP.cntsubFP_Disp(2)
-        ElseIf e.KeyCode >= 112 And e.KeyCode <= 135 Then
-            CntFP.cntFkey_Down_Chk(e.KeyCode - 111)
+        ElseIf e.KeyCode >= Keys.F1 And e.KeyCode <= Keys.F24 Then
+            CntFP.cntFkey_Down_Chk(e.KeyCode - Keys.F1 + 1)
         End If
     End Sub
     '----------------------------------------------------------------------------------
