@@ -1276,14 +1276,14 @@ Public Class Frm店間移動設定
 
     Private Sub subCOLOR_Marge_Syori()
 
-        Dim intMrow_str As Integer
-        Dim intMrow_End As Integer
+        Dim intCol_Str As Integer
+        Dim intCol_End As Integer
         Dim intCO As Integer
         Dim intMaxRow As Integer
-        Dim comboColor As Integer
+        Dim intColor_B As Integer
         Dim dRow As DataRow
 
-        intMrow_str = 1
+        intCol_Str = 1
 
         '項目設定
         mobjTemplate = mrs明細.Template
@@ -1301,15 +1301,15 @@ Public Class Frm店間移動設定
                 If intCO = 0 Then
                 Else
 
-                    If comboColor = CInt(dRow("COLOR")) Then
-                        intMrow_End = intCO * 5 + 5
-                        .ColumnHeaders.Merge(New TRange(intMrow_str, 0, intMrow_End, 0))
+                    If intColor_B = CInt(dRow("COLOR")) Then
+                        intCol_End = intCO * 5 + 5
+                        .ColumnHeaders.Merge(New TRange(intCol_Str, 0, intCol_End, 0))
                     Else
-                        intMrow_str = intCO * 5 + 1
+                        intCol_Str = intCO * 5 + 1
                     End If
 
                 End If
-                comboColor = CInt(dRow("COLOR"))
+                intColor_B = CInt(dRow("COLOR"))
             Next
         End With
 
