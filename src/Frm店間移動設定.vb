@@ -1023,7 +1023,7 @@ Public Class Frm店間移動設定
 
             RowFind = gdtb店COLOR.NewRow()
             RowFind("COLOR") = CInt(ROW("COLOR"))
-            RowFind("SIZE") = CStr(ROW("SIZE"))
+            RowFind("SIZE") = CInt(ROW("SIZE"))
             RowFind("COLORNM") = gFncSNAME_Nm_Get(8, CInt(ROW("COLOR")))
             RowFind("SIZENM") = gFncSNAME_Nm_Get(6, CInt(ROW("SIZE")))
             RowFind("NO") = mintYoko_CO
